@@ -84,7 +84,7 @@ Public Class progressindex
         Try
             ' The form is not closed here; the flag and Timer1 leave the closing to the form.
             f.TIMERON = True
-            f.Timer1.Enabled = True
+            f.BeginInvoke(New MethodInvoker(AddressOf f.Timer1.Start))
         Catch ex As Exception
 
         End Try
@@ -196,7 +196,7 @@ Public Class Progressth2
     Public Sub Close()
         Try
             f2.TIMERON = True
-            f2.Timer1.Enabled = True
+            f2.BeginInvoke(New MethodInvoker(AddressOf f2.Timer1.Start))
         Catch ex As Exception
         End Try
 

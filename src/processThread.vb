@@ -15,7 +15,7 @@ Public Class processThread
     Private Declare Function SetForegroundWindow Lib "User32.dll" (ByVal hWnd As IntPtr) As IntPtr
     Private Declare Function ShowWindow Lib "User32.dll" (ByVal hWnd As IntPtr, ByVal nCmdShow As Integer) As IntPtr
     Public Sub cancelx()
-        Me.f.cancelx()
+        Me.f.Invoke(New MethodInvoker(AddressOf Me.f.cancelx))
     End Sub
 
     ''' <summary>
@@ -118,7 +118,7 @@ Public Class processThread
         Try
 
             f.TIMERON = True
-            f.Timer1.Enabled = True
+            f.BeginInvoke(New MethodInvoker(AddressOf f.Timer1.Start))
         Catch ex As Exception
         End Try
 

@@ -16,15 +16,116 @@ Public Class DialogTests
         Return True
     End Function
 
+    ''' <summary>The open dialog of type T, once it is on screen.</summary>
+    Private Shared Function OpenDialog(Of T As Form)() As T
+        Dim found As T = Nothing
+        Assert.True(WaitFor(Function()
+                                found = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                Return found IsNot Nothing AndAlso found.Visible AndAlso found.IsHandleCreated
+                            End Function))
+        Return found
+    End Function
+
+    Private Shared Function Label(ByVal f As Form, ByVal name As String) As String
+        Return f.Controls(name).Text
+    End Function
+
+    Private Shared Sub ClickCancel(ByVal f As Form)
+        f.Invoke(New MethodInvoker(AddressOf CType(f.Controls("Button_cancelx"), Button).PerformClick))
+        Assert.True(WaitFor(Function() f.IsDisposed))
+    End Sub
+
     <Fact>
     Public Sub ProcessDialogOpensWithTitleAndMessage()
-        Dim p As New progressx.processThread
+        Dim p As New processThread
         p.Show("Copying", "Backup")
-        Assert.True(WaitFor(AddressOf p.is_form_progress_open))
+        Assert.True(WaitFor(Function() p.is_form_progress_open() AndAlso p.get_form().IsHandleCreated))
         Assert.Equal("Backup", p.get_form().Text)
-        Assert.Equal("Copying", p.get_form().Controls("lblMensaje").Text)
+        Assert.Equal("Copying", Label(p.get_form(), "lblMensaje"))
         p.Close_direct()
         Assert.True(WaitFor(Function() Not p.is_form_progress_open()))
+    End Sub
+
+    <Fact>
+    Public Sub ProcessDialogUpdatesAndCloses()
+        Dim p As New processThread
+        p.Show("Step 1", "Work", Nothing, 400, 0)
+        Assert.True(WaitFor(Function() p.is_form_progress_open() AndAlso p.get_form().IsHandleCreated))
+        ' A width above 0 sets the width; a height of 0 keeps frmProcess's own.
+        Assert.Equal(New Size(400, New frmProcess().Height), p.get_form().Size)
+        Assert.False(p.UPDATE_MESSAGE_cancel_x2("Step 2"))
+        Assert.Equal("Step 2", Label(p.get_form(), "lblMensaje"))
+        p.Close()
+        Assert.True(WaitFor(Function() Not p.is_form_progress_open()))
+    End Sub
+
+    <Fact>
+    Public Sub ProcessDialogCancelStopsTheMessages()
+        Dim focus As New Form
+        focus.Show()
+        For Each byButton As Boolean In {True, False}
+            Dim p As New processThread
+            p.Show("Step 1", "Work")
+            Assert.True(WaitFor(Function() p.is_form_progress_open() AndAlso p.get_form().IsHandleCreated))
+            p.set_form_focus(focus)
+            Dim message As Control = p.get_form().Controls("lblMensaje")
+            If byButton Then ClickCancel(p.get_form()) Else p.cancelx()
+            Assert.True(WaitFor(Function() Not p.is_form_progress_open()))
+            Assert.True(p.UPDATE_MESSAGE_cancel_x2("Step 2"))
+            Assert.Equal("Step 1", message.Text)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ProgressDialogTakesMaximumValuesAndMessages()
+        Dim p As New Progressth2
+        p.Show("Starting", "Import")
+        Dim f As frmprogress = OpenDialog(Of frmprogress)()
+        Assert.Equal("Import", f.Text)
+        Assert.Equal("Starting", Label(f, "lblMensaje"))
+        p.setMAXrogss(10)
+        Assert.False(p.setValProgss(4, "Row 4"))
+        ' A value above the maximum keeps the bar's old value.
+        Assert.False(p.setValProgss(11))
+        Dim bar As ProgressBar = CType(f.Controls("ProgressBar1"), ProgressBar)
+        Assert.Equal(10, bar.Maximum)
+        Assert.Equal(4, bar.Value)
+        Assert.Equal("Row 4", Label(f, "lblMensaje"))
+        p.Close()
+        Assert.True(WaitFor(Function() f.IsDisposed))
+    End Sub
+
+    <Fact>
+    Public Sub ProgressDialogCancelStopsTheUpdates()
+        Dim p As New Progressth2
+        p.Show("Starting")
+        Dim f As frmprogress = OpenDialog(Of frmprogress)()
+        Dim message As Control = f.Controls("lblMensaje")
+        Dim bar As ProgressBar = CType(f.Controls("ProgressBar1"), ProgressBar)
+        ClickCancel(f)
+        Assert.True(p.setValProgss(5, "Row 5"))
+        Assert.True(p.UPDATE_MESSAGE_cancel("Row 6"))
+        Assert.Equal("Starting", message.Text)
+        Assert.Equal(0, bar.Value)
+    End Sub
+
+    <Fact>
+    Public Sub SplashShowsLogoAndCaptionsAndCloses()
+        Dim logo As New Bitmap(8, 8)
+        Dim p As New progressindex(logo, "Center", "Bottom")
+        p.Show("Starting", "Splash")
+        Dim f As INDEXopen1 = OpenDialog(Of INDEXopen1)()
+        Assert.Same(logo, f.BackgroundImage)
+        Assert.Equal("Splash", f.Text)
+        Assert.Equal("Center", Label(f, "Label_center"))
+        Assert.Equal("Bottom", Label(f, "Label_bottom"))
+        Assert.False(p.UPDATE_MESSAGE_cancel("Loading data"))
+        Assert.Equal("Loading data", f.MESSAGE)
+        p.canCel_progress()
+        Assert.True(p.UPDATE_MESSAGE_cancel("Ignored"))
+        Assert.Equal("Loading data", f.MESSAGE)
+        p.Close()
+        Assert.True(WaitFor(Function() f.IsDisposed))
     End Sub
 
 End Class
