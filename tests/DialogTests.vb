@@ -76,6 +76,21 @@ Public Class DialogTests
         Next
     End Sub
 
+    ''' <summary>Needs the user32 stand-in from stubs/ on LD_LIBRARY_PATH.</summary>
+    <Fact>
+    Public Sub DraggingTheProcessDialogByItsMessageKeepsItWorking()
+        Dim p As New processThread
+        p.Show("Step 1", "Work")
+        Assert.True(WaitFor(Function() p.is_form_progress_open() AndAlso p.get_form().IsHandleCreated))
+        Dim message As Control = p.get_form().Controls("lblMensaje")
+        Dim onMouseDown As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        message.Invoke(New MethodInvoker(Sub() onMouseDown.Invoke(message, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})))
+        Assert.True(p.is_form_progress_open())
+        Assert.False(p.UPDATE_MESSAGE_cancel_x2("Step 2"))
+        p.Close()
+        Assert.True(WaitFor(Function() Not p.is_form_progress_open()))
+    End Sub
+
     <Fact>
     Public Sub ProgressDialogTakesMaximumValuesAndMessages()
         Dim p As New Progressth2
