@@ -26,6 +26,14 @@ Public Class DialogTests
         Return found
     End Function
 
+    ''' <summary>Shows a process dialog and waits until it is on screen.</summary>
+    Private Shared Function ShowProcess(ByVal message As String, ByVal title As String, Optional ByVal width As Integer = 0) As processThread
+        Dim p As New processThread
+        p.Show(message, title, Nothing, width, 0)
+        Assert.True(WaitFor(Function() p.is_form_progress_open() AndAlso p.get_form().IsHandleCreated))
+        Return p
+    End Function
+
     Private Shared Function Label(ByVal f As Form, ByVal name As String) As String
         Return f.Controls(name).Text
     End Function
@@ -37,9 +45,7 @@ Public Class DialogTests
 
     <Fact>
     Public Sub ProcessDialogOpensWithTitleAndMessage()
-        Dim p As New processThread
-        p.Show("Copying", "Backup")
-        Assert.True(WaitFor(Function() p.is_form_progress_open() AndAlso p.get_form().IsHandleCreated))
+        Dim p As processThread = ShowProcess("Copying", "Backup")
         Assert.Equal("Backup", p.get_form().Text)
         Assert.Equal("Copying", Label(p.get_form(), "lblMensaje"))
         p.Close_direct()
@@ -48,9 +54,7 @@ Public Class DialogTests
 
     <Fact>
     Public Sub ProcessDialogUpdatesAndCloses()
-        Dim p As New processThread
-        p.Show("Step 1", "Work", Nothing, 400, 0)
-        Assert.True(WaitFor(Function() p.is_form_progress_open() AndAlso p.get_form().IsHandleCreated))
+        Dim p As processThread = ShowProcess("Step 1", "Work", 400)
         ' A width above 0 sets the width; a height of 0 keeps frmProcess's own.
         Assert.Equal(New Size(400, New frmProcess().Height), p.get_form().Size)
         Assert.False(p.UPDATE_MESSAGE_cancel_x2("Step 2"))
@@ -64,9 +68,7 @@ Public Class DialogTests
         Dim focus As New Form
         focus.Show()
         For Each byButton As Boolean In {True, False}
-            Dim p As New processThread
-            p.Show("Step 1", "Work")
-            Assert.True(WaitFor(Function() p.is_form_progress_open() AndAlso p.get_form().IsHandleCreated))
+            Dim p As processThread = ShowProcess("Step 1", "Work")
             p.set_form_focus(focus)
             Dim message As Control = p.get_form().Controls("lblMensaje")
             If byButton Then ClickCancel(p.get_form()) Else p.cancelx()
@@ -74,14 +76,13 @@ Public Class DialogTests
             Assert.True(p.UPDATE_MESSAGE_cancel_x2("Step 2"))
             Assert.Equal("Step 1", message.Text)
         Next
+        focus.Close()
     End Sub
 
     ''' <summary>Needs the user32 stand-in from stubs/ on LD_LIBRARY_PATH.</summary>
     <Fact>
     Public Sub DraggingTheProcessDialogByItsMessageKeepsItWorking()
-        Dim p As New processThread
-        p.Show("Step 1", "Work")
-        Assert.True(WaitFor(Function() p.is_form_progress_open() AndAlso p.get_form().IsHandleCreated))
+        Dim p As processThread = ShowProcess("Step 1", "Work")
         Dim message As Control = p.get_form().Controls("lblMensaje")
         Dim onMouseDown As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         message.Invoke(New MethodInvoker(Sub() onMouseDown.Invoke(message, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})))
@@ -141,6 +142,16 @@ Public Class DialogTests
         Assert.Equal("Loading data", f.MESSAGE)
         p.Close()
         Assert.True(WaitFor(Function() f.IsDisposed))
+    End Sub
+
+    <Fact>
+    Public Sub UserControlCanBePlacedOnAForm()
+        Dim host As New Form
+        Dim control As New UserControl1
+        host.Controls.Add(control)
+        host.Show()
+        Assert.True(control.IsHandleCreated)
+        host.Close()
     End Sub
 
 End Class
