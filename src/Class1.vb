@@ -276,7 +276,11 @@ Public Class Progressth2
     End Sub
     Public Sub setValProgssddd()
         Try
-            f2.ProgressBar1.Value = xxx
+            If f2.InvokeRequired Then
+                f2.Invoke(New MethodInvoker(AddressOf setValProgssddd))
+            Else
+                f2.ProgressBar1.Value = xxx
+            End If
         Catch ex As Exception
 
         End Try
@@ -286,7 +290,11 @@ Public Class Progressth2
     ''' </summary>
     Public Sub setMAXrogss(ByVal II As Integer)
         Try
-            f2.ProgressBar1.Maximum = II
+            If f2.InvokeRequired Then
+                f2.Invoke(New MethodInvoker(Sub() setMAXrogss(II)))
+            Else
+                f2.ProgressBar1.Maximum = II
+            End If
         Catch ex As Exception
 
         End Try

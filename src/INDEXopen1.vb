@@ -35,7 +35,8 @@ Public Class INDEXopen1
     Public MESSAGE As String
     Private x As Integer = 0
     Private Sub frmProcess_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-
+        ' A Close that came before this window existed could not reach its thread.
+        If TIMERON Then Timer1.Start()
     End Sub
     ''' <summary>
     ''' Any tick closes and disposes the splash, so enabling Timer1 closes it on its own thread.

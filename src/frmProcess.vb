@@ -43,9 +43,8 @@ Public Class frmProcess
                 Me.TopMost = True
             Else
 
-                ' The owner is home_formx's own owner, not home_formx; a Nothing owner shows the
-                ' dialog unowned.
-                Me.ShowDialog(home_formx.Owner)
+                ' Modal to home_formx, the form the caller passed.
+                Me.ShowDialog(home_formx)
             End If
 
 
@@ -62,7 +61,8 @@ Public Class frmProcess
     Public MESSAGE As String
     Private x As Integer = 0
     Private Sub frmProcess_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-
+        ' A Close that came before this window existed could not reach its thread.
+        If TIMERON Then Timer1.Start()
     End Sub
     ''' <summary>
     ''' Each tick closes and disposes the form regardless of TIMERON. processThread.Close enables
@@ -110,9 +110,16 @@ Public Class frmProcess
         End If
         CLOSEX()
     End Sub
+    ''' <summary>
+    ''' Called from the worker's thread; the label is set on the dialog's own thread.
+    ''' </summary>
     Public Sub update_msg(ByVal str As String)
         Me.MESSAGE = str
-        Me.lblMensaje.Text = Me.MESSAGE
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(Sub() Me.lblMensaje.Text = Me.MESSAGE))
+        Else
+            Me.lblMensaje.Text = Me.MESSAGE
+        End If
     End Sub
 
     Private Sub Form1_MouseDown( _

@@ -6,8 +6,7 @@ Public Class frmprogress
 
     End Sub
     Public Overloads Sub ShowDialog(ByVal titlex As String, ByVal Mensaje As String, ByVal prgxx As Progressth2)
-        ' Shared setting: it turns off the cross-thread check for every control in the process, so
-        ' update_msg can set the label from the worker thread.
+        ' Shared setting: it turns off the cross-thread check for every control in the process.
         Control.CheckForIllegalCrossThreadCalls = False
         Try
             prg = prgxx
@@ -21,9 +20,16 @@ Public Class frmprogress
 
         End Try
     End Sub
+    ''' <summary>
+    ''' Called from the worker's thread; the label is set on the dialog's own thread.
+    ''' </summary>
     Public Sub update_msg(ByVal str As String)
         Me.MESSAGE = str
-        Me.lblMensaje.Text = Me.MESSAGE
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(Sub() Me.lblMensaje.Text = Me.MESSAGE))
+        Else
+            Me.lblMensaje.Text = Me.MESSAGE
+        End If
     End Sub
     Public TIMERON As Boolean = False
     Public Sub stopForm()
@@ -37,7 +43,8 @@ Public Class frmprogress
     End Sub
 
     Private Sub frmProcess_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-
+        ' A Close that came before this window existed could not reach its thread.
+        If TIMERON Then Timer1.Start()
     End Sub
     ''' <summary>
     ''' Every tick closes the form whatever TIMERON held. Enabling Timer1 (Interval 1) is how a

@@ -61,6 +61,11 @@ Public Class DialogTests
         Assert.Equal("Step 2", Label(p.get_form(), "lblMensaje"))
         p.Close()
         Assert.True(WaitFor(Function() Not p.is_form_progress_open()))
+        ' A Close right after Show, before the dialog's window exists, closes it too.
+        Dim quick As New processThread
+        quick.Show("Step 1", "Work")
+        quick.Close()
+        Assert.True(WaitFor(Function() quick.get_form().IsDisposed))
     End Sub
 
     <Fact>
@@ -99,8 +104,11 @@ Public Class DialogTests
         Dim f As frmprogress = OpenDialog(Of frmprogress)()
         Assert.Equal("Import", f.Text)
         Assert.Equal("Starting", Label(f, "lblMensaje"))
+        Dim setOnItsThread As Boolean = False
+        AddHandler f.Controls("lblMensaje").TextChanged, Sub() setOnItsThread = Not f.InvokeRequired
         p.setMAXrogss(10)
         Assert.False(p.setValProgss(4, "Row 4"))
+        Assert.True(setOnItsThread)
         ' A value above the maximum keeps the bar's old value.
         Assert.False(p.setValProgss(11))
         Dim bar As ProgressBar = CType(f.Controls("ProgressBar1"), ProgressBar)
