@@ -10,15 +10,14 @@ Imports System.Drawing
 ''' </summary>
 Public Class progressindex
 
-    Private messages As Thread
     Private t As Thread
     Dim f As INDEXopen1
-    Private messagexx As String = ""
+    Private first_message As String = ""
     ''' <summary>
     ''' Only canCel_progress assigns this, always to True, so once cancelled an instance stays
     ''' cancelled.
     ''' </summary>
-    Dim cancel_progressXX As Boolean = False
+    Dim cancelled As Boolean = False
 
 
     <DllImport("User32.dll")> _
@@ -30,27 +29,27 @@ Public Class progressindex
     Private Shared Function ShowWindow(ByVal hWnd As IntPtr, ByVal nCmdShow As Integer) As IntPtr
     End Function
 
-    Dim tX4 As Thread
-    Dim STRX As String = ""
-    Dim titlex As String = "Loading..."
-    Dim logoxx As Image = Nothing
-    Dim str_title_centerx As String = ""
-    Dim str_title_bottomx As String = ""
+    Dim message_thread As Thread
+    Dim last_message As String = ""
+    Dim title As String = "Loading..."
+    Dim logo As Image = Nothing
+    Dim title_center As String = ""
+    Dim title_bottom As String = ""
 
     Public Sub New(ByVal logox As Image, ByVal str_title_center As String, ByVal str_title_bottom As String)
-        logoxx = logox
-        str_title_centerx = str_title_center
-        str_title_bottomx = str_title_bottom
+        logo = logox
+        title_center = str_title_center
+        title_bottom = str_title_bottom
     End Sub
 
     Public Sub Show(ByVal message As String, Optional ByVal titlexx As String = "Loading...")
         Try
-            titlex = titlexx
-            messagexx = message
+            title = titlexx
+            first_message = message
             f = New INDEXopen1
-            If Not logoxx Is Nothing Then f.BackgroundImage = logoxx
-            f.Label_center.Text = str_title_centerx
-            f.Label_bottom.Text = str_title_bottomx
+            If Not logo Is Nothing Then f.BackgroundImage = logo
+            f.Label_center.Text = title_center
+            f.Label_bottom.Text = title_bottom
             ' Hooked before the thread starts, so a form that closes quickly still triggers the
             ' foreground restore.
             AddHandler f.Disposed, AddressOf Me.formDisposed
@@ -63,17 +62,17 @@ Public Class progressindex
 
     Private Sub formDisposed(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            Dim pp As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcessesByName(My.Application.Info.AssemblyName)
+            Dim aProcesses As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcessesByName(My.Application.Info.AssemblyName)
             ' Acts only when exactly one process named My.Application.Info.AssemblyName is found.
-            If pp.Length = 1 Then
-                Dim ii As Integer = 0
-                If pp(0).MainWindowHandle = 0 Then
-                    ii = 1
+            If aProcesses.Length = 1 Then
+                Dim i As Integer = 0
+                If aProcesses(0).MainWindowHandle = 0 Then
+                    i = 1
                 End If
-                SetForegroundWindow(pp(ii).MainWindowHandle)
+                SetForegroundWindow(aProcesses(i).MainWindowHandle)
                 ' 8 is SW_SHOWNA, which displays the window in its current state without
                 ' activating it.
-                ShowWindow(pp(ii).MainWindowHandle, 8)
+                ShowWindow(aProcesses(i).MainWindowHandle, 8)
             End If
         Catch ex As Exception
 
@@ -93,19 +92,19 @@ Public Class progressindex
 
     Private Sub showForm()
         Try
-            f.ShowDialog(titlex, messagexx, Me)
+            f.ShowDialog(title, first_message, Me)
         Catch ex As Exception
         End Try
     End Sub
 
 
     Public Sub canCel_progress()
-        cancel_progressXX = True
+        cancelled = True
     End Sub
 
     Public Sub UPDATE_MESSAGE()
         Try
-            f.update_msg(STRX)
+            f.update_msg(last_message)
         Catch ex As Exception
 
         End Try
@@ -115,16 +114,16 @@ Public Class progressindex
     ''' Returns True once cancelled, and from then on leaves the message unchanged.
     ''' </summary>
     Public Function UPDATE_MESSAGE_cancel(ByVal str As String) As Boolean
-        If cancel_progressXX = False Then
+        If cancelled = False Then
             Try
-                STRX = str
+                last_message = str
                 UPDATE_MESSAGE()
             Catch ex As Exception
 
             End Try
         End If
 
-        Return cancel_progressXX
+        Return cancelled
     End Function
 
     ''' <summary>
@@ -132,8 +131,8 @@ Public Class progressindex
     ''' </summary>
     Public Sub star_threadxxMSGF()
 
-        tX4 = New Thread(AddressOf UPDATE_MESSAGE)
-        tX4.Start()
+        message_thread = New Thread(AddressOf UPDATE_MESSAGE)
+        message_thread.Start()
 
     End Sub
 
@@ -144,16 +143,14 @@ End Class
 ''' Same pattern as progressindex, using frmprogress and adding a progress value and maximum.
 ''' </summary>
 Public Class Progressth2
-    Private messages As Thread
-    Private t2, t3 As Thread
-    Dim t4 As Thread
-    Private f2 As frmprogress
-    Private messagexx As String = ""
-    Private xxx As Integer = 0
-    Dim cancel_progressXX As Boolean = False
-    Dim j As Integer = 0
-    Dim STRX As String = ""
-    Dim titlex As String = "Loading..."
+    Private t, value_thread As Thread
+    Dim message_thread As Thread
+    Private f As frmprogress
+    Private first_message As String = ""
+    Private progress_value As Integer = 0
+    Dim cancelled As Boolean = False
+    Dim last_message As String = ""
+    Dim title As String = "Loading..."
 
 
     <DllImport("User32.dll")> _
@@ -167,26 +164,26 @@ Public Class Progressth2
 
     Public Sub Show(ByVal message As String, Optional ByVal titlexx As String = "Loading...")
         Try
-            titlex = titlexx
-            messagexx = message
-            f2 = New frmprogress
-            AddHandler f2.Disposed, AddressOf Me.formDisposed
-            t2 = New Thread(AddressOf showForm)
-            t2.Start()
+            title = titlexx
+            first_message = message
+            f = New frmprogress
+            AddHandler f.Disposed, AddressOf Me.formDisposed
+            t = New Thread(AddressOf showForm)
+            t.Start()
         Catch ex As Exception
         End Try
     End Sub
 
     Private Sub formDisposed(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            Dim pp As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcessesByName(My.Application.Info.AssemblyName)
-            If pp.Length = 1 Then
-                Dim ii As Integer = 0
-                If pp(0).MainWindowHandle = 0 Then
-                    ii = 1
+            Dim aProcesses As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcessesByName(My.Application.Info.AssemblyName)
+            If aProcesses.Length = 1 Then
+                Dim i As Integer = 0
+                If aProcesses(0).MainWindowHandle = 0 Then
+                    i = 1
                 End If
-                SetForegroundWindow(pp(ii).MainWindowHandle)
-                ShowWindow(pp(ii).MainWindowHandle, 8)
+                SetForegroundWindow(aProcesses(i).MainWindowHandle)
+                ShowWindow(aProcesses(i).MainWindowHandle, 8)
             End If
         Catch ex As Exception
 
@@ -195,8 +192,8 @@ Public Class Progressth2
 
     Public Sub Close()
         Try
-            f2.TIMERON = True
-            f2.BeginInvoke(New MethodInvoker(AddressOf f2.Timer1.Start))
+            f.TIMERON = True
+            f.BeginInvoke(New MethodInvoker(AddressOf f.Timer1.Start))
         Catch ex As Exception
         End Try
 
@@ -204,7 +201,7 @@ Public Class Progressth2
 
     Private Sub showForm()
         Try
-            f2.ShowDialog(titlex, messagexx, Me)
+            f.ShowDialog(title, first_message, Me)
         Catch ex As Exception
 
         End Try
@@ -215,71 +212,71 @@ Public Class Progressth2
     ''' keeps its old value (Maximum 100, value 150). Set the maximum first.
     ''' </summary>
     Public Function setValProgss(ByVal II As Integer) As Boolean
-        If cancel_progressXX = False Then
+        If cancelled = False Then
             Try
-                xxx = II
+                progress_value = II
                 setValProgssddd()
             Catch ex As Exception
             End Try
         End If
-        Return cancel_progressXX
+        Return cancelled
     End Function
 
     ''' <summary>
     ''' The message is updated before the value, and both are skipped once cancelled.
     ''' </summary>
     Public Function setValProgss(ByVal II As Integer, ByVal str As String) As Boolean
-        If cancel_progressXX = False Then
+        If cancelled = False Then
             Try
 
-                STRX = str
+                last_message = str
                 UPDATE_MESSAGE()
-                xxx = II
+                progress_value = II
                 setValProgssddd()
             Catch ex As Exception
             End Try
         End If
-        Return cancel_progressXX
+        Return cancelled
     End Function
 
     Public Function UPDATE_MESSAGE_cancel(ByVal str As String) As Boolean
-        If cancel_progressXX = False Then
+        If cancelled = False Then
             Try
 
-                STRX = str
+                last_message = str
                 UPDATE_MESSAGE()
             Catch ex As Exception
             End Try
         End If
-        Return cancel_progressXX
+        Return cancelled
     End Function
 
     Public Sub star_threadxx()
-        t3 = New Thread(AddressOf setValProgssddd)
-        t3.Start()
+        value_thread = New Thread(AddressOf setValProgssddd)
+        value_thread.Start()
     End Sub
 
     Public Sub star_threadxxMSG()
-        t4 = New Thread(AddressOf UPDATE_MESSAGE)
-        t4.Start()
+        message_thread = New Thread(AddressOf UPDATE_MESSAGE)
+        message_thread.Start()
     End Sub
 
     Private Sub UPDATE_MESSAGE()
         Try
-            f2.update_msg(STRX)
+            f.update_msg(last_message)
         Catch ex As Exception
 
         End Try
     End Sub
     Public Sub canCel_progress()
-        cancel_progressXX = True
+        cancelled = True
     End Sub
     Public Sub setValProgssddd()
         Try
-            If f2.InvokeRequired Then
-                f2.Invoke(New MethodInvoker(AddressOf setValProgssddd))
+            If f.InvokeRequired Then
+                f.Invoke(New MethodInvoker(AddressOf setValProgssddd))
             Else
-                f2.ProgressBar1.Value = xxx
+                f.ProgressBar1.Value = progress_value
             End If
         Catch ex As Exception
 
@@ -290,10 +287,10 @@ Public Class Progressth2
     ''' </summary>
     Public Sub setMAXrogss(ByVal II As Integer)
         Try
-            If f2.InvokeRequired Then
-                f2.Invoke(New MethodInvoker(Sub() setMAXrogss(II)))
+            If f.InvokeRequired Then
+                f.Invoke(New MethodInvoker(Sub() setMAXrogss(II)))
             Else
-                f2.ProgressBar1.Maximum = II
+                f.ProgressBar1.Maximum = II
             End If
         Catch ex As Exception
 

@@ -1,15 +1,14 @@
 Imports System.Reflection
 Public Class processThread
-    Private messages As Threading.Thread
 #Region "clases"
     Private t As Threading.Thread
     Private f As frmProcess
 #End Region
-    Private messagexx As String = ""
-    Private home_formxx1 As Form = Nothing
-    Private cancel_progressXX As Boolean = False
-    Private STRX As String = ""
-    Private titlex As String = "Loading..."
+    Private first_message As String = ""
+    Private home_form As Form = Nothing
+    Private cancelled As Boolean = False
+    Private last_message As String = ""
+    Private title As String = "Loading..."
     Public button_cancel As Button
 
     Private Declare Function SetForegroundWindow Lib "User32.dll" (ByVal hWnd As IntPtr) As IntPtr
@@ -24,11 +23,11 @@ Public Class processThread
     ''' </summary>
     Public Sub Show(ByVal message As String, Optional ByVal titlexx As String = "Loading...", Optional ByVal home_formxxx As Form = Nothing, Optional ByVal widthx As Integer = 0, Optional ByVal heigthx As Integer = 0)
         Try
-            Me.home_formxx1 = home_formxxx
+            Me.home_form = home_formxxx
             Dim w As Integer = My.Forms.frmProcess.Size.Width
             Dim h As Integer = My.Forms.frmProcess.Size.Height
-            titlex = titlexx
-            messagexx = message
+            title = titlexx
+            first_message = message
 
             f = New frmProcess
             Me.button_cancel = f.Button_cancelx
@@ -70,7 +69,7 @@ Public Class processThread
             Dim aProcesses As Process() = Process.GetProcessesByName(My.Application.Info.AssemblyName)
             If aProcesses.Length = 1 Then
                 Dim i As Integer
-                If CType(aProcesses(0).MainWindowHandle, Integer) <> 0 Then
+                If aProcesses(0).MainWindowHandle <> 0 Then
                     i = 0
                 Else
                     i = 1
@@ -125,7 +124,7 @@ Public Class processThread
     End Sub
     Private Sub showForm()
         Try
-            Me.f.ShowDialog(Me.titlex, Me.messagexx, Me, (Me.home_formxx1))
+            Me.f.ShowDialog(Me.title, Me.first_message, Me, Me.home_form)
         Catch ex As Exception
         End Try
     End Sub
@@ -133,11 +132,11 @@ Public Class processThread
     ''' The flag is never reset, so after a cancel this instance keeps reporting True.
     ''' </summary>
     Public Sub canCel_progress()
-        cancel_progressXX = True
+        cancelled = True
     End Sub
     Public Sub UPDATE_MESSAGE()
         Try
-            f.update_msg(STRX)
+            f.update_msg(last_message)
         Catch ex As Exception
 
         End Try
@@ -146,9 +145,9 @@ Public Class processThread
     ''' Returns the flag only; the message is left unchanged.
     ''' </summary>
     Public Function UPDATE_MESSAGE_cancel(ByVal str As String) As Boolean
-        If cancel_progressXX = False Then
+        If cancelled = False Then
         End If
-        Return Me.cancel_progressXX
+        Return Me.cancelled
     End Function
     ''' <summary>
     ''' Polled by the worker: updates the message only until cancelled, and returns True once Cancel
@@ -156,9 +155,9 @@ Public Class processThread
     ''' </summary>
     Public Function UPDATE_MESSAGE_cancel_x2(ByVal str As String) As Boolean
 
-        If cancel_progressXX = False Then
+        If cancelled = False Then
             Try
-                STRX = str
+                last_message = str
                 UPDATE_MESSAGE()
 
             Catch ex As Exception
@@ -166,7 +165,7 @@ Public Class processThread
             End Try
 
         End If
-        Return Me.cancel_progressXX
+        Return Me.cancelled
     End Function
 
 End Class
