@@ -1,7 +1,7 @@
 Public Class INDEXopen1
-    Private Sub frmProcess_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub INDEXopen1_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
     End Sub
-    Private Sub frmProcess_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub INDEXopen1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.Timer1.Enabled = False
 
     End Sub
@@ -18,7 +18,7 @@ Public Class INDEXopen1
     Public Overloads Sub ShowDialog(ByVal titlex As String, ByVal Mensaje As String, ByVal prgxx As progressindex)
         Control.CheckForIllegalCrossThreadCalls = False
         Try
-            prg2 = prgxx
+            prg = prgxx
             MESSAGE = Mensaje
             Me.Text = titlex
             Me.ShowDialog()
@@ -31,10 +31,9 @@ Public Class INDEXopen1
     Public Sub stopForm()
         TIMERON = False
     End Sub
-    Private prg2 As progressindex = Nothing
+    Private prg As progressindex = Nothing
     Public MESSAGE As String
-    Private x As Integer = 0
-    Private Sub frmProcess_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub INDEXopen1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A Close that came before this window existed could not reach its thread.
         If TIMERON Then Timer1.Start()
     End Sub

@@ -33,7 +33,7 @@ Public Class frmProcess
     Public Overloads Sub ShowDialog(ByVal titlex As String, ByVal Mensaje As String, ByVal prgxx As processThread, Optional ByVal home_formx As Form = Nothing)
         Control.CheckForIllegalCrossThreadCalls = False
         Try
-            prg2 = prgxx
+            prg = prgxx
             MESSAGE = Mensaje
             Me.lblMensaje.Text = Mensaje
             Me.Text = titlex
@@ -56,10 +56,9 @@ Public Class frmProcess
     Public Sub stopForm()
         TIMERON = False
     End Sub
-    Private prg2 As processThread = Nothing
+    Private prg As processThread = Nothing
     Public FORM_focus As Form = Nothing
     Public MESSAGE As String
-    Private x As Integer = 0
     Private Sub frmProcess_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A Close that came before this window existed could not reach its thread.
         If TIMERON Then Timer1.Start()
@@ -104,8 +103,8 @@ Public Class frmProcess
     ''' worker sees it on its next poll.
     ''' </summary>
     Public Sub cancelx()
-        If prg2 IsNot Nothing Then
-            Me.prg2.canCel_progress()
+        If prg IsNot Nothing Then
+            Me.prg.canCel_progress()
 
         End If
         CLOSEX()
@@ -122,7 +121,7 @@ Public Class frmProcess
         End If
     End Sub
 
-    Private Sub Form1_MouseDown( _
+    Private Sub frmProcess_MouseDown( _
         ByVal sender As System.Object, _
         ByVal e As System.Windows.Forms.MouseEventArgs) _
         Handles lblMensaje.MouseDown, Me.MouseDown

@@ -37,12 +37,11 @@ Public Class frmprogress
     End Sub
     Private prg As Progressth2 = Nothing
     Public MESSAGE As String
-    Private x As Integer = 0
-    Private Sub frmProcess_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmprogress_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.Timer1.Enabled = False
     End Sub
 
-    Private Sub frmProcess_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmprogress_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A Close that came before this window existed could not reach its thread.
         If TIMERON Then Timer1.Start()
     End Sub
